@@ -119,8 +119,7 @@ Public Class EQParser
         mNewSteps = New List(Of EquationStep)
         If Peek() = ControlChars.NullChar Then Return Fail(ERR_EMPTY, "")
         If Not ParseSum() Then Return False
-        If Peek() = ")"c Then Return Fail(ERR_PARENTHESES, "")
-        If mintPos < mstrText.Length Then Return Fail(ERR_MISSING_OPERATOR, (mintPos + 1).ToString)
+        If Peek() <> ControlChars.NullChar Then Return FailUnexpected()
         mSteps = mNewSteps
         ReDim mdblStack(mSteps.Count)
         Return True
@@ -272,13 +271,19 @@ Public Class EQParser
     End Function
 
     Private Function CloseParenthesis() As Boolean
+        If Peek() <> ")"c Then Return FailUnexpected()
+        mintPos += 1
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Tells what stands where an operator, a closing parenthesis or the end was expected.
+    ''' </summary>
+    Private Function FailUnexpected() As Boolean
         Dim ch As Char = Peek()
-        If ch = ")"c Then
-            mintPos += 1
-            Return True
-        End If
-        If ch = ControlChars.NullChar Then Return Fail(ERR_PARENTHESES, "")
-        Return Fail(ERR_MISSING_OPERATOR, (mintPos + 1).ToString)
+        If ch = ")"c Or ch = ControlChars.NullChar Then Return Fail(ERR_PARENTHESES, "")
+        If Char.IsLetterOrDigit(ch) Or ch = "."c Or ch = "("c Then Return Fail(ERR_MISSING_OPERATOR, (mintPos + 1).ToString)
+        Return Fail(ERR_INVALID_CHARACTER, ch.ToString)
     End Function
 
     ''' <summary>

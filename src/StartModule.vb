@@ -10,6 +10,7 @@ Public Module StartModule
             Application.EnableVisualStyles()
             Application.DoEvents()
         End If
+        AddHandler Application.ThreadException, AddressOf UnhandledExceptionProc
         Application.Run(New frmImplicit)
     End Sub
 

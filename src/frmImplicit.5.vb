@@ -719,7 +719,7 @@ Partial Public Class frmImplicit
             If Not (frmFunctionEdit.mblnNothingDone) Then
                 ' The new item is appended, but index 0 is selected, so the new function is
                 ' selected only when it is the sole entry.
-                lstFunctions.Items.Add(New MyFunctions(mstrFunctionName))
+                lstFunctions.Items.Add(New MyFunctions(Common.mstrFunctionName))
                 'Make this function selected
                 lstFunctions.SelectedIndex = 0
                 lstFunctions.Focus()

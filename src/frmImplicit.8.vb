@@ -242,7 +242,7 @@ Partial Public Class frmImplicit
 		Dim gNT As Graphics = Graphics.FromImage(ret)
 		Dim hDC As IntPtr = g.GetHdc()
 		Dim TO_hDC As IntPtr = gNT.GetHdc()
-		BitBlt(TO_hDC.ToInt32, 0, 0, rect.Width, rect.Height, hDC.ToInt32, rect.X, rect.Y, SRCCOPY)
+		BitBlt(TO_hDC, 0, 0, rect.Width, rect.Height, hDC, rect.X, rect.Y, SRCCOPY)
 		copyRect = ret
 		g.ReleaseHdc(hDC)
 		gNT.ReleaseHdc(TO_hDC)
