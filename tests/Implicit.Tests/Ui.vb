@@ -6,14 +6,14 @@ Imports System.Threading
 ''' <summary>
 ''' Starts the program's main window on one UI thread for each test, as StartModule.Main does, and
 ''' answers the modal dialogs that a job opens the way a user would: each answer queued with Expect
-''' is given to the next dialog that shows. A dialog with no answer left fails the test and is
-''' closed, so that no dialog blocks the run.
+''' is given to the next dialog that shows, once. A dialog with no answer left, or any error, fails
+''' the test and closes the dialogs, so that none blocks the run.
 ''' </summary>
 Public Module Ui
     Private mThread As Thread
     Private mContext As Control
     Private mAnswers As New Queue(Of Action(Of Form))
-    Private mAnswered As Form
+    Private mAnswered As New HashSet(Of Form)
     Private mError As Exception
     ''' <summary>The texts of the message boxes answered in this test.</summary>
     Public Messages As New List(Of String)
@@ -73,15 +73,19 @@ Public Module Ui
         For Each f As Form In Application.OpenForms
             If f.Modal AndAlso f.Visible Then dialog = f
         Next
-        If dialog Is Nothing OrElse dialog Is mAnswered Then Exit Sub
-        mAnswered = dialog
-        If mAnswers.Count = 0 Then
-            mError = If(mError, New Exception("Unexpected dialog: " & dialog.Text & " " & MessageText(dialog)))
+        mAnswered.RemoveWhere(Function(f) Not f.Visible)
+        If dialog Is Nothing Then Exit Sub
+        If mError IsNot Nothing Then
             dialog.Close()
-            Exit Sub
+        ElseIf mAnswered.Add(dialog) Then
+            If mAnswers.Count = 0 Then
+                mError = New Exception("Unexpected dialog: " & dialog.Text & " " & MessageText(dialog))
+                dialog.Close()
+            Else
+                Dim answer As Action(Of Form) = mAnswers.Dequeue()
+                dialog.BeginInvoke(New MethodInvoker(Sub() answer(dialog)))
+            End If
         End If
-        Dim answer As Action(Of Form) = mAnswers.Dequeue()
-        dialog.BeginInvoke(New MethodInvoker(Sub() answer(dialog)))
     End Sub
 
     Private Function MessageText(ByVal dialog As Form) As String
@@ -120,6 +124,40 @@ Public Module Ui
                End Sub)
         Field(Of MenuItem)(form, "mnuFunctionCreate").PerformClick()
     End Sub
+
+    Public Function Names(ByVal form As frmImplicit) As String()
+        Return Field(Of ListBox)(form, "lstFunctions").Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToArray()
+    End Function
+
+    ''' <summary>How many pixels of the image, or of one area of it, have this colour.</summary>
+    Public Function Pixels(ByVal image As Image, ByVal color As Color, Optional ByVal area As Rectangle = Nothing) As Integer
+        Dim bitmap As New Bitmap(image)
+        If area.IsEmpty Then area = New Rectangle(Point.Empty, bitmap.Size)
+        Dim count As Integer = 0
+        For x As Integer = area.Left To area.Right - 1
+            For y As Integer = area.Top To area.Bottom - 1
+                If bitmap.GetPixel(x, y).ToArgb() = color.ToArgb() Then count += 1
+            Next
+        Next
+        Return count
+    End Function
+
+    ''' <summary>Selects the first function and clicks Select and Plot.</summary>
+    Public Sub SelectAndPlot(ByVal form As frmImplicit)
+        Field(Of ListBox)(form, "lstFunctions").SelectedIndex = 0
+        Field(Of Button)(form, "btnSelectAndPlot").PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' A new path in a folder without dots: the program takes a file's name and extension from the
+    ''' first dot after the last backslash.
+    ''' </summary>
+    Public Function TempPath(ByVal name As String) As String
+        IO.Directory.CreateDirectory("/tmp/implicit-tests")
+        Dim path As String = "/tmp/implicit-tests/" & name
+        IO.File.Delete(path)
+        Return path
+    End Function
 
     ''' <summary>A control, menu item or field of a form, by its name in the program's code.</summary>
     Public Function Field(Of T)(ByVal owner As Object, ByVal name As String) As T
