@@ -79,11 +79,14 @@ Public Module Ui
             dialog.Close()
         ElseIf mAnswered.Add(dialog) Then
             If mAnswers.Count = 0 Then
-                mError = New Exception("Unexpected dialog: " & dialog.Text & " " & MessageText(dialog))
+                mError = New Exception("Unexpected dialog: " & dialog.Text & " " & MessageText(dialog) & " after " & String.Join("|", Messages))
                 dialog.Close()
             Else
                 Dim answer As Action(Of Form) = mAnswers.Dequeue()
-                dialog.BeginInvoke(New MethodInvoker(Sub() answer(dialog)))
+                dialog.BeginInvoke(New MethodInvoker(Sub()
+                                                         answer(dialog)
+                                                         mAnswered.Remove(dialog)
+                                                     End Sub))
             End If
         End If
     End Sub
