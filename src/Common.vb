@@ -152,8 +152,10 @@ Public Class Common
                 frmFunctionEdit.mblnNothingDone = False
 
                 ' The loop bound is read once at the start. Each RemoveAt drops the item from
-                ' SelectedIndices, so index 0 always points at the next selected item.
+                ' SelectedIndices, so index 0 always points at the next selected item, whose slot
+                ' is freed first.
                 For z = 0 To (lstSelectFunction.SelectedIndices.Count - 1)
+                    frmImplicit.InitializeFunction(frmImplicit.GetFunctionFromName(lstSelectFunction.SelectedItems(0).ToString()))
                     lstSelectFunction.Items.RemoveAt(lstSelectFunction.SelectedIndices(0))
                 Next
 

@@ -86,7 +86,7 @@ Public Class FileOps
         End If
 
         ' Check filetype.
-        If GetExtension(_OpenFileDialog.FileName) <> _FileExtension Then
+        If String.Compare(GetExtension(_OpenFileDialog.FileName), _FileExtension, True) <> 0 Then
             MsgBox("Not a valid file.")
             _TextLoad = ""
             Return
@@ -136,7 +136,7 @@ Public Class FileOps
         End If
 
         ' Check filetype.
-        If GetExtension(_OpenFileDialog.FileName) <> _FileExtension Then
+        If String.Compare(GetExtension(_OpenFileDialog.FileName), _FileExtension, True) <> 0 Then
             MsgBox("Not a valid file.")
             _TextLoad = ""
             Return False
@@ -214,8 +214,8 @@ Public Class FileOps
             If flname.Substring(i, 1) = "\" Then lastslash = i
         Next
         GetFileName = flname.Substring(lastslash + 1)
-        ' Cut at the first dot: "C:\data\plot.v1.txt" gives "plot".
-        i = GetFileName.IndexOf(".")
+        ' Cut at the last dot: "C:\data\plot.v1.txt" gives "plot.v1".
+        i = GetFileName.LastIndexOf(".")
         If i <> -1 Then
             GetFileName = GetFileName.Substring(0, i)
         End If
@@ -231,7 +231,7 @@ Public Class FileOps
             If flname.Substring(i, 1) = "\" Then lastslash = i
         Next
         GetExtension = flname.Substring(lastslash + 1)
-        i = GetExtension.IndexOf(".")
+        i = GetExtension.LastIndexOf(".")
         If i <> -1 Then
             GetExtension = GetExtension.Substring(i + 1)
         Else

@@ -105,6 +105,7 @@ Public Class frmFunctionCreate
         ' the list.
         FunctionName = txtFunction
         frmReach.ShowDialog(Me)
+        frmReach.Dispose()
 
     End Sub
 

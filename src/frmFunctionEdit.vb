@@ -157,6 +157,7 @@ Public Class frmFunctionEdit
 
         frmFunctionList.mblnIsCreating = False
         frmList.ShowDialog(Me)
+        frmList.Dispose()
     End Sub
 
 #End Region

@@ -346,7 +346,7 @@ Partial Public Class frmImplicit
         frmAboutBox.ShowDialog(Me)
     End Sub
 
-    Private Sub mnuHelpHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelpHelp.Click, btnHelp.Click
+    Private Sub mnuHelpHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelpHelp.Click
         Help.ShowHelp(btnHelp, mstrTITLE & ".chm")
     End Sub
 
@@ -542,6 +542,14 @@ Partial Public Class frmImplicit
 
 
     End Sub
+
+    ''' <summary>
+    ''' Ctrl+X is File > Exit's shortcut everywhere but in a text box, where it cuts the selected text.
+    ''' </summary>
+    Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
+        If keyData = (Keys.Control Or Keys.X) And TypeOf ActiveControl Is TextBox Then Return False
+        Return MyBase.ProcessCmdKey(msg, keyData)
+    End Function
 
     Private Sub txtArray_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtXmin.KeyPress, txtXmax.KeyPress, txtYmin.KeyPress, txtYmax.KeyPress, txtC.KeyPress, txtIncC.KeyPress
         txtTextBoxKeyPress(sender, e)

@@ -51,10 +51,10 @@ Partial Public Class frmImplicit
         Dim yval As Single
         Dim xstr As String
         Dim ystr As String
-        If chkCoordinates.Checked Then
+        If chkCoordinates.Checked And IsNumeric(txtXmin.Text) And IsNumeric(txtXmax.Text) And IsNumeric(txtYmin.Text) And IsNumeric(txtYmax.Text) Then
             ' Maps pixels to world coordinates, with y inverted. For example, with both axes from
-            ' -5 to 5 in a 400 x 400 box, the pixel (100, 100) shows (-2.5, 2.5). The limit text
-            ' boxes must hold numbers.
+            ' -5 to 5 in a 400 x 400 box, the pixel (100, 100) shows (-2.5, 2.5). While a limit
+            ' box holds no number, such as "." being typed, no coordinates are shown.
             xval = CType((CType(txtXmax.Text, Double) - CType(txtXmin.Text, Double)) * e.X / CType(pboPlot.Width, Double) + CType(txtXmin.Text, Double), Decimal)
             yval = CType(-(CType(txtYmax.Text, Double) - CType(txtYmin.Text, Double)) * e.Y / CType(pboPlot.Height, Double) + CType(txtYmax.Text, Double), Decimal)
             ' cboDecimals is read only while coordinates are shown. chkCoordinates_CheckedChanged
@@ -186,6 +186,7 @@ Partial Public Class frmImplicit
         If blnPlotFunction Then
             If mEquation.SetEquation(mstrFunctionName) = False Then
                 MsgBox(mEquation.GetErrorMessage)
+                g.Dispose()
                 Exit Sub
             End If
             ' Each run advances the level by the increment before sampling. The first drawn curve
@@ -268,6 +269,7 @@ Partial Public Class frmImplicit
                 dblX = dblX + dblXstep
             Next i
         End If
+        g.Dispose()
         Cursor.Current = Cursors.Arrow
     End Sub
     Private Sub graph_ifntn(ByVal G As Graphics, ByVal first() As Double, ByVal second() As Double, ByVal i As Integer, ByVal stepsize As Integer, ByVal grid_coarse As Integer, ByVal grid_x1 As Integer, ByVal grid_x2 As Integer, ByVal grid_y1 As Integer, ByVal grid_y2 As Integer)
@@ -419,11 +421,11 @@ Partial Public Class frmImplicit
             Case Is = 25
                 dot(G, grid_x1, grid_y1)
                 dot(G, grid_x2, grid_y1 + CInt(weight_pt(grid_coarse, value_b, value_c) * ASPECT + 0.5))
-                dot(G, grid_x2 + weight_pt(grid_coarse, value_d, value_c), grid_y2)
+                dot(G, grid_x1 + weight_pt(grid_coarse, value_d, value_c), grid_y2)
             Case Is = 38
                 dot(G, grid_x1, grid_y1)
                 dot(G, grid_x2, grid_y1 + CInt(weight_pt(grid_coarse, value_b, value_c) * ASPECT + 0.5))
-                dot(G, grid_x2 + weight_pt(grid_coarse, value_d, value_c), grid_y2)
+                dot(G, grid_x1 + weight_pt(grid_coarse, value_d, value_c), grid_y2)
             Case Is = 137
                 dot(G, grid_x2, grid_y1)
                 dot(G, grid_x1, grid_y1 + CInt(weight_pt(grid_coarse, value_a, value_d) * ASPECT + 0.5))
@@ -487,11 +489,11 @@ Partial Public Class frmImplicit
             Case Is = 6
                 dot(G, grid_x1, grid_y1)
                 dot(G, grid_x2, grid_y1)
-                dot(G, grid_x1 + weight_pt(grid_coarse, value_d, value_c), grid_y1)
+                dot(G, grid_x1 + weight_pt(grid_coarse, value_d, value_c), grid_y2)
             Case Is = 9
                 dot(G, grid_x1, grid_y1)
                 dot(G, grid_x2, grid_y1)
-                dot(G, grid_x1 + weight_pt(grid_coarse, value_d, value_c), grid_y1)
+                dot(G, grid_x1 + weight_pt(grid_coarse, value_d, value_c), grid_y2)
             Case Is = 129
                 dot(G, grid_x2, grid_y1)
                 dot(G, grid_x2, grid_y2)
@@ -511,6 +513,7 @@ Partial Public Class frmImplicit
             Case Is = 24
                 dot(G, grid_x1, grid_y1)
                 dot(G, grid_x2, grid_y1 + CInt(weight_pt(grid_coarse, value_b, value_c) * ASPECT + 0.5))
+                dot(G, grid_x1, grid_y2)
             Case Is = 36
                 dot(G, grid_x1, grid_y1)
                 dot(G, grid_x2, grid_y1 + CInt(weight_pt(grid_coarse, value_b, value_c) * ASPECT + 0.5))

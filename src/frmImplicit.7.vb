@@ -203,11 +203,11 @@ Partial Public Class frmImplicit
             Case 25
                 dot(G, grid_x1, grid_y1)
                 dot(G, grid_x2, grid_y1 + CInt(Me.weight_pt(grid_coarse, a2, a3) * ASPECT + 0.5))
-                dot(G, grid_x2 + Me.weight_pt(grid_coarse, a4, a3), grid_y2)
+                dot(G, grid_x1 + Me.weight_pt(grid_coarse, a4, a3), grid_y2)
             Case 38
                 dot(G, grid_x1, grid_y1)
                 dot(G, grid_x2, grid_y1 + CInt(Me.weight_pt(grid_coarse, a2, a3) * ASPECT + 0.5))
-                dot(G, grid_x2 + Me.weight_pt(grid_coarse, a4, a3), grid_y2)
+                dot(G, grid_x1 + Me.weight_pt(grid_coarse, a4, a3), grid_y2)
             Case 137
                 dot(G, grid_x2, grid_y1)
                 dot(G, grid_x1, grid_y1 + CInt(Me.weight_pt(grid_coarse, a1, a4) * ASPECT + 0.5))
@@ -271,11 +271,11 @@ Partial Public Class frmImplicit
             Case 6
                 dot(G, grid_x1, grid_y1)
                 dot(G, grid_x2, grid_y1)
-                dot(G, grid_x1 + Me.weight_pt(grid_coarse, a4, a3), grid_y1)
+                dot(G, grid_x1 + Me.weight_pt(grid_coarse, a4, a3), grid_y2)
             Case 9
                 dot(G, grid_x1, grid_y1)
                 dot(G, grid_x2, grid_y1)
-                dot(G, grid_x1 + Me.weight_pt(grid_coarse, a4, a3), grid_y1)
+                dot(G, grid_x1 + Me.weight_pt(grid_coarse, a4, a3), grid_y2)
             Case 129
                 dot(G, grid_x2, grid_y1)
                 dot(G, grid_x2, grid_y2)
@@ -295,6 +295,7 @@ Partial Public Class frmImplicit
             Case 24
                 dot(G, grid_x1, grid_y1)
                 dot(G, grid_x2, grid_y1 + CInt(Me.weight_pt(grid_coarse, a2, a3) * ASPECT + 0.5))
+                dot(G, grid_x1, grid_y2)
             Case 36
                 dot(G, grid_x1, grid_y1)
                 dot(G, grid_x2, grid_y1 + CInt(Me.weight_pt(grid_coarse, a2, a3) * ASPECT + 0.5))
@@ -768,12 +769,15 @@ Partial Public Class frmImplicit
         Dim myObject As New myPenAndPlot
         ' The read order must match the write order in mnuSaveOptions_Click. A file shorter than
         ' 12 bytes makes ReadInt32 throw EndOfStreamException before any colour is applied.
-        myObject.myPenColor = Color.FromArgb(reader.ReadInt32())
-        myObject.myPlotColor = Color.FromArgb(reader.ReadInt32())
-        myObject.myAxisColor = Color.FromArgb(reader.ReadInt32())
+        Try
+            myObject.myPenColor = Color.FromArgb(reader.ReadInt32())
+            myObject.myPlotColor = Color.FromArgb(reader.ReadInt32())
+            myObject.myAxisColor = Color.FromArgb(reader.ReadInt32())
+        Finally
+            istream.Close()
+        End Try
 
 
-        istream.Close()
 
 
         mPen.Color = myObject.myPenColor

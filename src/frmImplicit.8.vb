@@ -181,9 +181,9 @@ Partial Public Class frmImplicit
 		ElseIf Capture = captureArea.Screen Then
 			hwndRect = Screen.PrimaryScreen.Bounds ' Capture the screen
 		Else ' Otherwise, capture the limited window area
-			hwndRect = New Rectangle(grpPlot.Left, grpPlot.Top, grpPlot.Width, grpPlot.Height)
+			hwndRect = New Rectangle(Me.PointToScreen(grpPlot.Location), grpPlot.Size)
 		End If
-		newMap = New Bitmap(hwndRect.Right, hwndRect.Bottom) ' Create a new image
+		newMap = New Bitmap(hwndRect.Width, hwndRect.Height) ' Create a new image
 		g = Graphics.FromImage(newMap) '<- To draw the screenshot
 		' Get window handle to capture from window
 		hDC = GetDC(0) '<- Get window reference for screen from point 0,0 (hwnd<-- 0)
@@ -194,11 +194,12 @@ Partial Public Class frmImplicit
 		ElseIf Capture = captureArea.Screen Then ' Otherwise, just offset by the screen bounds
 			BitBlt(MyWindow.ToInt32, 0, 0, hwndRect.Right, hwndRect.Bottom, hDC, Screen.PrimaryScreen.Bounds.Left, Screen.PrimaryScreen.Bounds.Top, SRCCOPY)
 		Else ' Display at the left and top of the window and capture only the requested window region size
-			BitBlt(MyWindow.ToInt32, 0, 0, hwndRect.Width, hwndRect.Height, hDC, grpPlot.Left, grpPlot.Top, SRCCOPY)
+			BitBlt(MyWindow.ToInt32, 0, 0, hwndRect.Width, hwndRect.Height, hDC, hwndRect.Left, hwndRect.Top, SRCCOPY)
 		End If
 		' Each GetHdc and GetDC is paired with its release before the bitmap is returned.
 		g.ReleaseHdc(MyWindow)
 		ReleaseDC(0, hDC)
+		g.Dispose()
 		Return newMap
 	End Function
 
@@ -220,7 +221,10 @@ Partial Public Class frmImplicit
 			' The preview raises PD.PrintPage, which draws bmp, so bmp must be set before PrintBMP
 			' runs.
 			oPrintDialog.ShowDialog()
+			oPrintDialog.Dispose()
 		End If
+		myDialog.Dispose()
+		PD.Dispose()
 	End Sub
 
 	Private Sub PD_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PD.PrintPage

@@ -159,14 +159,19 @@ Public Class FunctionTests
     End Sub
 
     <Fact>
-    Public Sub OpenRefusesAFileOfAnotherExtension()
+    Public Sub OpenRefusesAFileOfAnotherExtensionAndTakesTheOneAfterTheLastDot()
         Dim path As String = TempPath("functions.txt")
         IO.File.WriteAllText(path, TWO_FUNCTIONS)
+        IO.File.WriteAllText(TempPath("plot.v1.imw"), TWO_FUNCTIONS)
         Ui.Run(Sub(form)
                    Expect(FileName(path), Press("OK"))
                    Field(Of MenuItem)(form, "mnuOpen").PerformClick()
                    Assert.Equal({"Not a valid file."}, Messages)
                    Assert.Empty(Names(form))
+                   Expect(FileName("/tmp/implicit-tests/plot.v1.imw"))
+                   Field(Of MenuItem)(form, "mnuOpen").PerformClick()
+                   Assert.Equal({"x^2+y^2", "x*y"}, Names(form))
+                   Assert.Equal(" Implicit (File: /tmp/implicit-tests/plot.v1)", form.Text)
                End Sub)
     End Sub
 
@@ -174,6 +179,10 @@ Public Class FunctionTests
     Public Sub ExitAsksToSaveUnsavedFunctions()
         Ui.Run(Sub(form)
                    NewFunction(form, "x+y")
+                   SelectAndPlot(form)
+                   Dim xMin As TextBox = Field(Of TextBox)(form, "txtXmin")
+                   xMin.Focus()
+                   Assert.False(CBool(CallMethod(xMin, "ProcessCmdKey", New Message(), Keys.Control Or Keys.X)))
                    Expect(Press("Yes"), Press("No"))
                    Field(Of Button)(form, "btnExit").PerformClick()
                    Assert.Equal({"Are you sure you want to exit?", "Do you want to save your implicit functions before exiting?"}, Messages)

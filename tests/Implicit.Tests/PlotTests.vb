@@ -92,6 +92,24 @@ Public Class PlotTests
                    Assert.Equal("-20 0 0 20", Limits(form))
                    Field(Of Button)(form, "btnUndo").PerformClick()
                    Assert.Equal("-10 10 -10 10", Limits(form))
+                   Field(Of TextBox)(form, "txtXmin").Text = "."
+                   CallMethod(box, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 0, 0, 0))
+                   Assert.Equal("", Field(Of ToolTip)(form, "_DemoPictureBoxToolTip").GetToolTip(box))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ACellWithCornersOnTheLevelDotsItsBottomEdgeCrossingInsideTheCell()
+        Ui.Run(Sub(form)
+                   Field(Of TextBox)(form, "txtC").Text = "0"
+                   ' Corners a1 a2 a3 a4 clockwise from the top left of the cell (10, 10)-(30, 30).
+                   For Each corners As Double() In {New Double() {0, 0, -1, 1}, New Double() {0, 1, -1, 1}}
+                       Dim cell As New Bitmap(40, 40)
+                       Using g As Graphics = Graphics.FromImage(cell)
+                           CallMethod(form, "graph_iifntn", g, New Double(,) {{corners(0), corners(1)}, {corners(3), corners(2)}}, 1, 1, 1, 20, 10, 30, 10, 30)
+                       End Using
+                       Assert.True(Pixels(cell, Color.Red, New Rectangle(19, 29, 3, 3)) > 0)
+                   Next
                End Sub)
     End Sub
 

@@ -153,7 +153,7 @@ Public Module Ui
 
     ''' <summary>
     ''' A new path in a folder without dots: the program takes a file's name and extension from the
-    ''' first dot after the last backslash.
+    ''' last dot after the last backslash.
     ''' </summary>
     Public Function TempPath(ByVal name As String) As String
         IO.Directory.CreateDirectory("/tmp/implicit-tests")
