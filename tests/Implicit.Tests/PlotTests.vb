@@ -102,11 +102,11 @@ Public Class PlotTests
     Public Sub ACellWithCornersOnTheLevelDotsItsBottomEdgeCrossingInsideTheCell()
         Ui.Run(Sub(form)
                    Field(Of TextBox)(form, "txtC").Text = "0"
-                   ' Corners a1 a2 a3 a4 clockwise from the top left of the cell (10, 10)-(30, 30).
-                   For Each corners As Double() In {New Double() {0, 0, -1, 1}, New Double() {0, 1, -1, 1}}
+                   ' The corner values as they lie on the cell (10, 10)-(30, 30): top row, then bottom row.
+                   For Each corners As Double(,) In {New Double(,) {{0, 0}, {1, -1}}, New Double(,) {{0, 1}, {1, -1}}}
                        Dim cell As New Bitmap(40, 40)
                        Using g As Graphics = Graphics.FromImage(cell)
-                           CallMethod(form, "graph_iifntn", g, New Double(,) {{corners(0), corners(1)}, {corners(3), corners(2)}}, 1, 1, 1, 20, 10, 30, 10, 30)
+                           CallMethod(form, "graph_iifntn", g, corners, 1, 1, 1, 20, 10, 30, 10, 30)
                        End Using
                        Assert.True(Pixels(cell, Color.Red, New Rectangle(19, 29, 3, 3)) > 0)
                    Next
