@@ -25,11 +25,11 @@ Public Class frmFunctionCreate
         ' The dialog must be shown with an owner, or this line throws.
         Me.Icon = Me.Owner.Icon
     End Sub
-    Private Sub txtXMin_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtXMin.TextChanged, txtYMin.TextChanged, txtXMax.TextChanged, txtYMax.TextChanged
+    Private Sub txtArray_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtXMin.TextChanged, txtYMin.TextChanged, txtXMax.TextChanged, txtYMax.TextChanged
         'limit length and ensure that the first enterred character is not a minus sign
         Common.txtTextBoxChanged(sender)
     End Sub
-    Private Sub txtIncC_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtXMin.MouseLeave, txtYMin.MouseLeave, txtYMax.MouseLeave, txtXMax.MouseLeave
+    Private Sub txtArray_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtXMin.MouseLeave, txtYMin.MouseLeave, txtYMax.MouseLeave, txtXMax.MouseLeave
         'user may leave text box and return with cursor at any imaginable position
         'therefore it is safer and clearer to catch text changed events rather than key events
         'next problem is that two events can be thrown on one change

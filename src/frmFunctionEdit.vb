@@ -45,11 +45,11 @@ Public Class frmFunctionEdit
         mblnNothingDone = True
     End Sub
 
-    Private Sub txtXMin_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtXMin.TextChanged, txtXMax.TextChanged, txtYMin.TextChanged, txtYMax.TextChanged
+    Private Sub txtArray_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtXMin.TextChanged, txtXMax.TextChanged, txtYMin.TextChanged, txtYMax.TextChanged
         txtTextBoxChanged(sender)
     End Sub
 
-    Private Sub txtIncC_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtXMin.MouseLeave, txtXMax.MouseLeave, txtYMin.MouseLeave, txtYMax.MouseLeave
+    Private Sub txtArray_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtXMin.MouseLeave, txtXMax.MouseLeave, txtYMin.MouseLeave, txtYMax.MouseLeave
         ReplaceDecimalWithZero(sender, e)
     End Sub
 

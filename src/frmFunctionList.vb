@@ -79,10 +79,7 @@ Public Class frmFunctionList
 
     End Sub
 
-    ''' <summary>
-    ''' Despite its name, this handles DoubleClick, so double-clicking an item inserts it.
-    ''' </summary>
-    Private Sub lstListFunctions_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstListFunctions.DoubleClick
+    Private Sub lstListFunctions_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstListFunctions.DoubleClick
 
         InsertSelectedFunction()
 
@@ -105,7 +102,7 @@ Public Class frmFunctionList
 
     End Sub
 
-    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSelect.Click, mnuHelp.Click
+    Private Sub mnuContextItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSelect.Click, mnuHelp.Click
 
         Dim SelectedMenu As System.Windows.Forms.MenuItem = CType(sender, System.Windows.Forms.MenuItem)
         Dim menuName As String = SelectedMenu.Text
@@ -118,7 +115,7 @@ Public Class frmFunctionList
         End Select
     End Sub
 
-    Private Sub lstListFunctions_SelectedIndexChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstListFunctions.SelectedIndexChanged
+    Private Sub lstListFunctions_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstListFunctions.SelectedIndexChanged
 
         Dim mySelectedFunction As MyFunctions = CType(lstListFunctions.SelectedItem, MyFunctions)
         Dim strFunctionName As String = mySelectedFunction.ToString

@@ -1,7 +1,7 @@
 Partial Public Class frmImplicit
     Inherits System.Windows.Forms.Form
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmImplicit_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim FileOps1 As New FileOps(mstrFileExtension, mstrTITLE, OpenFileDialog1)
 
         Dim currentProcess As Process = Process.GetCurrentProcess
@@ -555,11 +555,11 @@ Partial Public Class frmImplicit
         txtTextBoxKeyPress(sender, e)
     End Sub
 
-    Private Sub txtIncC_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtXmin.MouseLeave, txtXmax.MouseLeave, txtYmin.MouseLeave, txtYmax.MouseLeave, txtC.MouseLeave, txtIncC.MouseLeave
+    Private Sub txtArray_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtXmin.MouseLeave, txtXmax.MouseLeave, txtYmin.MouseLeave, txtYmax.MouseLeave, txtC.MouseLeave, txtIncC.MouseLeave
         ReplaceDecimalWithZero(sender, e)
     End Sub
 
-    Private Sub txtXMin_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtXmin.TextChanged, txtXmax.TextChanged, txtYmin.TextChanged, txtYmax.TextChanged, txtC.TextChanged, txtIncC.TextChanged
+    Private Sub txtArray_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtXmin.TextChanged, txtXmax.TextChanged, txtYmin.TextChanged, txtYmax.TextChanged, txtC.TextChanged, txtIncC.TextChanged
         txtTextBoxChanged(sender)
 
         ' The graph labels follow every change in any of the six boxes, including c and its
@@ -811,7 +811,7 @@ Partial Public Class frmImplicit
     Public Shared Sub ShowFunctions()
     End Sub
 
-    Private Sub ToolBar1_ButtonClick_1(ByVal sender As System.Object, _
+    Private Sub ToolBar1_ButtonClick(ByVal sender As System.Object, _
     ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
 
         Dim strToolTip As String
@@ -830,7 +830,7 @@ Partial Public Class frmImplicit
         End If
 
     End Sub
-    Private Sub lstListFunctions_SelectedIndexChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstFunctions.SelectedIndexChanged
+    Private Sub lstFunctions_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstFunctions.SelectedIndexChanged
         Dim fStruct As MyFunctions
         Dim intFunctionNumber As Integer
         Dim strTemp As String

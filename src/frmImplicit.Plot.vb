@@ -45,7 +45,7 @@ Partial Public Class frmImplicit
         mPbmp = newImageOnPictureBox1
         rtbColor.Clear()
     End Sub
-    Private Sub DemoPictureBox_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) _
+    Private Sub pboPlot_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) _
                         Handles pboPlot.MouseMove
         Dim xval As Single
         Dim yval As Single
@@ -61,13 +61,13 @@ Partial Public Class frmImplicit
             ' keeps it enabled only then.
             xstr = FormatNumber(xval, CInt(cboDecimals.Text), TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
             ystr = FormatNumber(yval, CInt(cboDecimals.Text), TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
-            _DemoPictureBoxToolTip.SetToolTip(pboPlot, "(" & xstr & ", " & ystr & ")" _
+            _pboPlotToolTip.SetToolTip(pboPlot, "(" & xstr & ", " & ystr & ")" _
                 & Microsoft.VisualBasic.vbCr & "Click to make this point the center of the screen.")
         Else
-            _DemoPictureBoxToolTip.SetToolTip(pboPlot, "")
+            _pboPlotToolTip.SetToolTip(pboPlot, "")
         End If
     End Sub
-    Private Sub Form1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+    Private Sub frmImplicit_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
 
     End Sub
     Private Sub FormResize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
@@ -106,7 +106,7 @@ Partial Public Class frmImplicit
         pt = New Point((target.Width * 0.5), (target.Height * 0.5))
         Cursor.Position = target.PointToScreen(pt)
     End Sub
-    Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pboPlot.DoubleClick
+    Private Sub pboPlot_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pboPlot.DoubleClick
 
     End Sub
 

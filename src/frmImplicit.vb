@@ -28,7 +28,7 @@ Partial Public Class frmImplicit
     Public Shared mstrVersion As String = "1.09"
     Public Shared mstrDATE As String = "April 23, 2005"
 
-    Dim _DemoPictureBoxToolTip As New ToolTip
+    Dim _pboPlotToolTip As New ToolTip
 
     'Graphic Variables
     Dim mblnRepaint As Boolean

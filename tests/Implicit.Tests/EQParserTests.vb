@@ -1,5 +1,5 @@
 ''' <summary>
-''' The parser as the main window sets it up in Form1_Load: variables x and y, the error messages
+''' The parser as the main window sets it up in frmImplicit_Load: variables x and y, the error messages
 ''' and the user function power.
 ''' </summary>
 Public Class EQParserTests

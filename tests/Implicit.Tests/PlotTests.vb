@@ -87,14 +87,14 @@ Public Class PlotTests
                    SelectAndPlot(form)
                    Dim box As PictureBox = Field(Of PictureBox)(form, "pboPlot")
                    CallMethod(box, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 0, 0, 0))
-                   Assert.Equal("(-10.0, 10.0)" & vbCr & "Click to make this point the center of the screen.", Field(Of ToolTip)(form, "_DemoPictureBoxToolTip").GetToolTip(box))
+                   Assert.Equal("(-10.0, 10.0)" & vbCr & "Click to make this point the center of the screen.", Field(Of ToolTip)(form, "_pboPlotToolTip").GetToolTip(box))
                    CallMethod(box, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
                    Assert.Equal("-20 0 0 20", Limits(form))
                    Field(Of Button)(form, "btnUndo").PerformClick()
                    Assert.Equal("-10 10 -10 10", Limits(form))
                    Field(Of TextBox)(form, "txtXmin").Text = "."
                    CallMethod(box, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 0, 0, 0))
-                   Assert.Equal("", Field(Of ToolTip)(form, "_DemoPictureBoxToolTip").GetToolTip(box))
+                   Assert.Equal("", Field(Of ToolTip)(form, "_pboPlotToolTip").GetToolTip(box))
                End Sub)
     End Sub
 
