@@ -135,16 +135,16 @@ Public Class Common
 
 
             'Get function string from selected item
-            Dim mstrFunctionName As String
-            mstrFunctionName = SelectedFunc.ToString()
+            Dim strFunctionName As String
+            strFunctionName = SelectedFunc.ToString()
 
             'Returns index of the selected function
             Dim i As Integer
             ' The slot is looked up by name before the list items are removed.
-            i = frmImplicit.GetFunctionFromName(mstrFunctionName)
+            i = frmImplicit.GetFunctionFromName(strFunctionName)
 
             Dim msg As String
-            msg = "Are you sure you want to delete the function " + mstrFunctionName + "?"
+            msg = "Are you sure you want to delete the function " + strFunctionName + "?"
 
             If (MsgBox(msg, MsgBoxStyle.YesNo, frmImplicit.mstrTITLE) = MsgBoxResult.Yes) Then
 

@@ -3,7 +3,7 @@ Imports System.Windows.Forms.DialogResult
 
 Public Class frmAbout
 
-    ' Implements the About command on the Help menu of frmMain.
+    ' Implements the About command on the Help menu of frmImplicit.
 
     ' Private Management functions.
     Private Sub frmAbout_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress

@@ -14,7 +14,7 @@ Partial Public Class frmFunctionCreate
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents grpFunctiom As System.Windows.Forms.GroupBox
+    Friend WithEvents grpFunction As System.Windows.Forms.GroupBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents txtXMin As System.Windows.Forms.TextBox
@@ -35,7 +35,7 @@ Partial Public Class frmFunctionCreate
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
-        Me.grpFunctiom = New System.Windows.Forms.GroupBox
+        Me.grpFunction = New System.Windows.Forms.GroupBox
         Me.btnView = New System.Windows.Forms.Button
         Me.txtFunction = New System.Windows.Forms.TextBox
         Me.Label1 = New System.Windows.Forms.Label
@@ -52,24 +52,24 @@ Partial Public Class frmFunctionCreate
         Me.btnCancel = New System.Windows.Forms.Button
         Me.GroupBox2 = New System.Windows.Forms.GroupBox
         Me.txtComment = New System.Windows.Forms.TextBox
-        Me.grpFunctiom.SuspendLayout()
+        Me.grpFunction.SuspendLayout()
         Me.GroupBox1.SuspendLayout()
         Me.GroupBox2.SuspendLayout()
         Me.SuspendLayout()
         '
-        'grpFunctiom
+        'grpFunction
         '
-        Me.grpFunctiom.Controls.Add(Me.btnView)
-        Me.grpFunctiom.Controls.Add(Me.txtFunction)
-        Me.grpFunctiom.Controls.Add(Me.Label1)
-        Me.grpFunctiom.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.grpFunctiom.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.grpFunctiom.Location = New System.Drawing.Point(14, 8)
-        Me.grpFunctiom.Name = "grpFunctiom"
-        Me.grpFunctiom.Size = New System.Drawing.Size(292, 88)
-        Me.grpFunctiom.TabIndex = 0
-        Me.grpFunctiom.TabStop = False
-        Me.grpFunctiom.Text = " Implicit Function "
+        Me.grpFunction.Controls.Add(Me.btnView)
+        Me.grpFunction.Controls.Add(Me.txtFunction)
+        Me.grpFunction.Controls.Add(Me.Label1)
+        Me.grpFunction.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.grpFunction.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.grpFunction.Location = New System.Drawing.Point(14, 8)
+        Me.grpFunction.Name = "grpFunction"
+        Me.grpFunction.Size = New System.Drawing.Size(292, 88)
+        Me.grpFunction.TabIndex = 0
+        Me.grpFunction.TabStop = False
+        Me.grpFunction.Text = " Implicit Function "
         '
         'btnView
         '
@@ -248,7 +248,7 @@ Partial Public Class frmFunctionCreate
         Me.Controls.Add(Me.btnCancel)
         Me.Controls.Add(Me.btnAccept)
         Me.Controls.Add(Me.GroupBox1)
-        Me.Controls.Add(Me.grpFunctiom)
+        Me.Controls.Add(Me.grpFunction)
         Me.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Fixed3D
         Me.MaximizeBox = False
@@ -257,7 +257,7 @@ Partial Public Class frmFunctionCreate
         Me.SizeGripStyle = System.Windows.Forms.SizeGripStyle.Hide
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = " Create Implicit Function"
-        Me.grpFunctiom.ResumeLayout(False)
+        Me.grpFunction.ResumeLayout(False)
         Me.GroupBox1.ResumeLayout(False)
         Me.GroupBox2.ResumeLayout(False)
         Me.ResumeLayout(False)

@@ -99,13 +99,13 @@ Public Class frmFunctionCreate
     End Sub
     Private Sub btnView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnView.Click
 
-        Dim frmReach As New frmFunctionList
+        Dim frmList As New frmFunctionList
         frmFunctionList.mblnIsCreating = True
         ' This field is shared, so it holds the text box of the dialog that most recently opened
         ' the list.
         FunctionName = txtFunction
-        frmReach.ShowDialog(Me)
-        frmReach.Dispose()
+        frmList.ShowDialog(Me)
+        frmList.Dispose()
 
     End Sub
 

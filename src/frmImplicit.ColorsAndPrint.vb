@@ -12,7 +12,7 @@ Partial Public Class frmImplicit
 
 #Region " MENU ITEMS -> "
 
-#Region " Sub whatToPrint(Optional ByVal opt As Boolean = True)"
+#Region " strXYRange "
 	Public Structure strXYRange
 		Dim x1 As Double
 		Dim y1 As Double
@@ -93,19 +93,19 @@ Partial Public Class frmImplicit
 
 #End Region
 
-#Region " Sub SelectColor() As Boolean"
+#Region " Function SelectColor() As Boolean"
 	''' <summary>
 	''' Steps mColor through 0..13 and wraps to 0 after 13. A checked chkSingleColor leaves the pen
 	''' colour unchanged and returns True.
 	''' </summary>
 	Private Function SelectColor() As Boolean
-		Dim myColor As Integer = 14
+		Dim intNumberOfColors As Integer = 14
 
 		If chkSingleColor.Checked Then Return True
 
 		' Starting from mColor = 13, the increment gives 14, which wraps to 0 (Red).
 		mColor = mColor + 1
-		If mColor >= myColor Then mColor = 0
+		If mColor >= intNumberOfColors Then mColor = 0
 		Select Case mColor
 			Case 0 'Red
 				mPen.Color = Color.Red

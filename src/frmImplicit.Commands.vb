@@ -438,7 +438,7 @@ Partial Public Class frmImplicit
 
         ' Curves are redrawn only when the plot option is checked. Otherwise only the axes are
         ' drawn.
-        If cboPlot.Checked Then
+        If chkPlot.Checked Then
             CheckIncC()
             Call Plot(True)
         Else
@@ -533,7 +533,7 @@ Partial Public Class frmImplicit
         txtYmax.Text = StripTrailingZeros(txtYmax.Text)
 
         ClearGraphics()
-        If cboPlot.Checked = True Then
+        If chkPlot.Checked = True Then
             CheckIncC()
             Call Plot(True)
         Else
@@ -740,11 +740,11 @@ Partial Public Class frmImplicit
 
     Private Sub StartSelectToPlot()
         If lstFunctions.SelectedItems.Count > 0 Then
-            Dim fStruct As MyFunctions = CType(lstFunctions.SelectedItem, MyFunctions)
+            Dim objFunc As MyFunctions = CType(lstFunctions.SelectedItem, MyFunctions)
             Dim strFunName As String
             Dim intFunctionNo As Integer
 
-            strFunName = fStruct.ToString()
+            strFunName = objFunc.ToString()
             mstrFunctionName = strFunName
 
             intFunctionNo = GetFunctionFromName(strFunName)
@@ -831,7 +831,7 @@ Partial Public Class frmImplicit
 
     End Sub
     Private Sub lstFunctions_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstFunctions.SelectedIndexChanged
-        Dim fStruct As MyFunctions
+        Dim objFunc As MyFunctions
         Dim intFunctionNumber As Integer
         Dim strTemp As String
 
@@ -840,8 +840,8 @@ Partial Public Class frmImplicit
             Exit Sub
         End If
 
-        fStruct = CType(lstFunctions.SelectedItem, MyFunctions)
-        strTemp = fStruct.ToString
+        objFunc = CType(lstFunctions.SelectedItem, MyFunctions)
+        strTemp = objFunc.ToString
         intFunctionNumber = GetFunctionFromName(strTemp)
 
         strTemp = "Function: " & strTemp & _

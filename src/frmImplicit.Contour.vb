@@ -31,8 +31,8 @@ Partial Public Class frmImplicit
         'draw_a, draw_b, draw_c, draw_d, and dot functions.
 
         Dim CASE_ECD401 As Short = 0 'value for representing case E,C,D,40,1 
-        Dim CASE_LOW As Short = 1 'function values less than C
-        Dim CASE_HIGH As Short = 2 'function values greater then c
+        Dim CASE_HIGH As Short = 1 'function values greater than C
+        Dim CASE_LOW As Short = 2 'function values less than C
         Dim CASE_FLAT As Short = 3
 
         'a1,a2,a3,a4 hold the four corner values of the region
@@ -50,10 +50,10 @@ Partial Public Class frmImplicit
         Dim value1 As Double
 
 
-        ' b1nary_val may be one of the following:
+        ' binary_val may be one of the following:
         ' CASE_ECD401, CASE_HIGH, CASE_LOW, or CASE_FLAT
 
-        Dim b1nary_val As Short
+        Dim binary_val As Short
 
         'the main logic is inside a For - Next loop
 
@@ -62,7 +62,7 @@ Partial Public Class frmImplicit
         Dim C As Double = CDbl(txtC.Text)
         ' Must start at 0 because the code is built up by shifting. Any leftover bits would change
         ' the case that is picked.
-        b1nary_val = 0
+        binary_val = 0
 
         For ctr1 = 0 To 3
             Select Case ctr1
@@ -83,18 +83,18 @@ Partial Public Class frmImplicit
             ' Each corner shifts the earlier codes left by 2 bits and adds its own 2-bit code, so
             ' a1 ends in the top bits and a4 in the bottom. Example: a1 above C and a2, a3, a4
             ' below gives 01 10 10 10 = 106.
-            case_type = b1nary_val << 2
+            case_type = binary_val << 2
 
             ' This test comes before the comparisons with C, so a MAX_DOUBLE corner always codes
             ' as 3. No case below contains a 3 field, so such a cell draws nothing.
             If value1 = MAX_DOUBLE Then
-                b1nary_val = case_type Or CASE_FLAT
+                binary_val = case_type Or CASE_FLAT
             ElseIf value1 = C Then
-                b1nary_val = case_type Or CASE_ECD401
+                binary_val = case_type Or CASE_ECD401
             ElseIf value1 > C Then
-                b1nary_val = case_type Or CASE_LOW
+                binary_val = case_type Or CASE_HIGH
             Else
-                b1nary_val = case_type Or CASE_HIGH
+                binary_val = case_type Or CASE_LOW
             End If
 
         Next ctr1
@@ -102,7 +102,7 @@ Partial Public Class frmImplicit
         ' Cases come in pairs that differ only by swapping every 1 and 2 field. The curve crosses
         ' the cell in the same place whichever side of C the corners are on, so both members of a
         ' pair draw the same. Codes that are not listed draw nothing.
-        Select Case b1nary_val
+        Select Case binary_val
             ' 170 and 85 have all four corners on the same side of C, so the curve does not cross
             ' this cell.
             Case 170
@@ -606,7 +606,7 @@ Partial Public Class frmImplicit
 
             ClearGraphics()
 
-            If Me.cboPlot.Checked Then
+            If Me.chkPlot.Checked Then
                 CheckIncC()
                 Plot(True)
             Else
@@ -744,14 +744,14 @@ Partial Public Class frmImplicit
         Me.SaveFileDialog1.FileName = objFileOps.FileName
 
         ' FileMode.Create empties an existing file before writing.
-        Dim istream As New System.IO.FileStream(Me.SaveFileDialog1.FileName, System.IO.FileMode.Create, System.IO.FileAccess.Write)
-        Dim writer As New System.IO.BinaryWriter(istream)
+        Dim ostream As New System.IO.FileStream(Me.SaveFileDialog1.FileName, System.IO.FileMode.Create, System.IO.FileAccess.Write)
+        Dim writer As New System.IO.BinaryWriter(ostream)
         writer.Write(myObjectToBeSerialized.myPenColor.ToArgb())
         writer.Write(myObjectToBeSerialized.myPlotColor.ToArgb())
         writer.Write(myObjectToBeSerialized.myAxisColor.ToArgb())
         writer.Flush()
 
-        istream.Close()
+        ostream.Close()
     End Sub
 
     Private Sub mnuOpenOptions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOpenOptions.Click

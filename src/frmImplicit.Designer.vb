@@ -96,7 +96,7 @@ Partial Public Class frmImplicit
         Me.lblXMinGraph = New System.Windows.Forms.Label
         Me.GroupBox2 = New System.Windows.Forms.GroupBox
         Me.Label9 = New System.Windows.Forms.Label
-        Me.cboPlot = New System.Windows.Forms.CheckBox
+        Me.chkPlot = New System.Windows.Forms.CheckBox
         Me.cboZoom = New System.Windows.Forms.ComboBox
         Me.btnUndo = New System.Windows.Forms.Button
         Me.btnZoomOut = New System.Windows.Forms.Button
@@ -735,7 +735,7 @@ Partial Public Class frmImplicit
         'GroupBox2
         '
         Me.GroupBox2.Controls.Add(Me.Label9)
-        Me.GroupBox2.Controls.Add(Me.cboPlot)
+        Me.GroupBox2.Controls.Add(Me.chkPlot)
         Me.GroupBox2.Controls.Add(Me.cboZoom)
         Me.GroupBox2.Controls.Add(Me.btnUndo)
         Me.GroupBox2.Controls.Add(Me.btnZoomOut)
@@ -758,17 +758,17 @@ Partial Public Class frmImplicit
         Me.Label9.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.ToolTip2.SetToolTip(Me.Label9, "Zooms and plots.")
         '
-        'cboPlot
+        'chkPlot
         '
-        Me.cboPlot.CheckAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.cboPlot.Checked = True
-        Me.cboPlot.CheckState = System.Windows.Forms.CheckState.Checked
-        Me.cboPlot.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.cboPlot.Location = New System.Drawing.Point(151, 80)
-        Me.cboPlot.Name = "cboPlot"
-        Me.cboPlot.Size = New System.Drawing.Size(16, 24)
-        Me.cboPlot.TabIndex = 4
-        Me.cboPlot.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.chkPlot.CheckAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.chkPlot.Checked = True
+        Me.chkPlot.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.chkPlot.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.chkPlot.Location = New System.Drawing.Point(151, 80)
+        Me.chkPlot.Name = "chkPlot"
+        Me.chkPlot.Size = New System.Drawing.Size(16, 24)
+        Me.chkPlot.TabIndex = 4
+        Me.chkPlot.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'cboZoom
         '

@@ -273,13 +273,13 @@ Partial Public Class frmImplicit
         Cursor.Current = Cursors.Arrow
     End Sub
     Private Sub graph_ifntn(ByVal G As Graphics, ByVal first() As Double, ByVal second() As Double, ByVal i As Integer, ByVal stepsize As Integer, ByVal grid_coarse As Integer, ByVal grid_x1 As Integer, ByVal grid_x2 As Integer, ByVal grid_y1 As Integer, ByVal grid_y2 As Integer)
-        Dim grid_corners As Short = 0
-        Dim forever1 As Short = 1
-        Dim forever2 As Short = 2
-        Dim eps As Short = 3
+        Dim CASE_ECD401 As Short = 0
+        Dim CASE_HIGH As Short = 1
+        Dim CASE_LOW As Short = 2
+        Dim CASE_FLAT As Short = 3
         ' The level being traced comes from txtC on every call, so that text must parse as a
         ' number while cells are drawn.
-        Dim refer As Double = CType(txtC.Text, Double)
+        Dim C As Double = CType(txtC.Text, Double)
         Dim marker As Short = 0
         Dim corner_consider As Integer = 0
         Dim temp_value As Double
@@ -316,13 +316,13 @@ Partial Public Class frmImplicit
             ' Plot, so they score 3. No case below contains a 3 pair, which means any cell
             ' touching an undefined corner draws nothing.
             If (temp_value = MAX_DOUBLE) Or (temp_value = -MAX_DOUBLE) Then
-                marker = leftshift Or eps
-            ElseIf (temp_value = refer) Then
-                marker = leftshift Or grid_corners
-            ElseIf (temp_value > refer) Then
-                marker = leftshift Or forever1
+                marker = leftshift Or CASE_FLAT
+            ElseIf (temp_value = C) Then
+                marker = leftshift Or CASE_ECD401
+            ElseIf (temp_value > C) Then
+                marker = leftshift Or CASE_HIGH
             Else
-                marker = leftshift Or forever2
+                marker = leftshift Or CASE_LOW
             End If
             corner_consider = corner_consider + 1
         Loop

@@ -176,7 +176,7 @@ Partial Public Class frmImplicit
     Friend WithEvents cboZoom As System.Windows.Forms.ComboBox
     Friend WithEvents ToolTip2 As System.Windows.Forms.ToolTip
     Friend WithEvents lblYMaxGraph As System.Windows.Forms.Label
-    Friend WithEvents cboPlot As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPlot As System.Windows.Forms.CheckBox
     Friend WithEvents lblYMinGraph As System.Windows.Forms.Label
     Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents lblXMaxGraph As System.Windows.Forms.Label
