@@ -290,11 +290,8 @@ Public Class Common
     Public Shared Sub ReplaceDecimalWithZero(ByVal sender As Object, ByVal e As System.EventArgs)
         'Purpose: Provides validation for the add a function routine
 
-        'Declare object variables
-        Dim tb As TextBox = New TextBox
-
         'Set TextBox object to sender
-        tb = CType(sender, TextBox)
+        Dim tb As TextBox = CType(sender, TextBox)
 
         Try
             'Convert the number to a double and then to a string.

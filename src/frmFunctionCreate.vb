@@ -38,7 +38,7 @@ Public Class frmFunctionCreate
         'therefore my first change will throw the text changed event and the second change will throw the keyup event
         'using the MouseLeave should catch all these double changes and may catch some single ones that the text changed catches first 
 
-        Common.ReplaceDecimalWithZero((sender), e)
+        Common.ReplaceDecimalWithZero(sender, e)
 
 
     End Sub

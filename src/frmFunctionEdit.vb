@@ -66,7 +66,6 @@ Public Class frmFunctionEdit
     Private Sub btnAccept_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAccept.Click
         'Remove all spaces from string  ' "x+(ysinx)" = "x+(ysinx)"
         Dim i As Integer
-        Dim intFuncToCopyFrom As Integer
 
         ' Spaces are removed before the empty check and the duplicate comparison, so input that is
         ' only spaces counts as no function.
@@ -102,9 +101,8 @@ Public Class frmFunctionEdit
 
         'Now all is well , save the data 
 
-        intFuncToCopyFrom = mintFunctionNumber
         ' The edit is written back into the same slot it was loaded from in Load.
-        With frmImplicit.mFunction(intFuncToCopyFrom)
+        With frmImplicit.mFunction(mintFunctionNumber)
             .Name = Me.txtFunction.Text
             .x_start = Me.txtXMin.Text
             .x_end = Me.txtXMax.Text

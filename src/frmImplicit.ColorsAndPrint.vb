@@ -229,12 +229,11 @@ Partial Public Class frmImplicit
 
 	Private Sub PD_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PD.PrintPage
 		' Draw the bitmap (screenshot) on the page.
-		Dim x As Integer, y As Integer, img As Image ' Create our print image graphics
-		img = bmp
+		Dim x As Integer, y As Integer
 		' Center the image within the print range specified.
-		x = Math.Max(0, (e.PageSettings.Bounds.Width - img.Width) / 2)
-		y = Math.Max(0, (e.PageSettings.Bounds.Height - img.Height) / 2)
-		e.Graphics.DrawImage(img, x, y)
+		x = Math.Max(0, (e.PageSettings.Bounds.Width - bmp.Width) / 2)
+		y = Math.Max(0, (e.PageSettings.Bounds.Height - bmp.Height) / 2)
+		e.Graphics.DrawImage(bmp, x, y)
 	End Sub
 #End Region
 
@@ -251,7 +250,6 @@ Partial Public Class frmImplicit
 		g.ReleaseHdc(hDC)
 		gNT.ReleaseHdc(TO_hDC)
 		g.Dispose()
-		gNT.Dispose()
 		gNT.Dispose()
 	End Function
 

@@ -403,13 +403,9 @@ Partial Public Class frmImplicit
 
     Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAccept.Click, btnClear.Click
 
-        Dim btnTemp As System.Windows.Forms.Button
-
-        btnTemp = CType(sender, System.Windows.Forms.Button)
-
         ' Dispatch depends on the button caption. Renaming "&Accept" in the designer would make
         ' Accept behave like Clear, which redraws without curves.
-        If btnTemp.Text = "&Accept" Then
+        If CType(sender, System.Windows.Forms.Button).Text = "&Accept" Then
             'Check that incc ok
             If txtIncC.Text.Length <> 0 Then CheckIncC()
 
@@ -704,14 +700,10 @@ Partial Public Class frmImplicit
     Sub StartFileSave()
         Dim FileOps1 As New FileOps(mstrFileExtension, mstrTITLE, SaveFileDialog1)
 
-        Dim strIn As String
-        Dim blnReturn As Boolean
-        strIn = ConstructStringToSave()
-        FileOps1.TextSave = strIn
+        FileOps1.TextSave = ConstructStringToSave()
 
-        blnReturn = FileOps1.FileSaveText()
         ' The caption and the save flag change only when the save succeeded.
-        If blnReturn Then
+        If FileOps1.FileSaveText() Then
             mblnSaveNewFunctions = False
             Me.Text = " " & mstrTITLE & " (File: " & FileOps1.FileName & ")"
         End If
@@ -752,7 +744,7 @@ Partial Public Class frmImplicit
             grpPlot.Text = " Function: " & strFunName & " = c."
 
             If mFunction(intFunctionNo).Comment <> "" Then
-                grpPlot.Text = grpPlot.Text & " Comment: " & ReplaceAmpersand(mFunction(intFunctionNo).Comment.ToString)
+                grpPlot.Text = grpPlot.Text & " Comment: " & ReplaceAmpersand(mFunction(intFunctionNo).Comment)
             End If
 
             'Show Xmin and Xmax on screen + graph
@@ -851,7 +843,7 @@ Partial Public Class frmImplicit
             mFunction(intFunctionNumber).y_end & ")"
 
         If mFunction(intFunctionNumber).Comment <> "" Then
-            strTemp = strTemp & vbCr & "Comment: " & ReplaceAmpersand(mFunction(intFunctionNumber).Comment.ToString)
+            strTemp = strTemp & vbCr & "Comment: " & ReplaceAmpersand(mFunction(intFunctionNumber).Comment)
         End If
 
         ToolTip1.SetToolTip(lstFunctions, strTemp)

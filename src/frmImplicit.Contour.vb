@@ -692,7 +692,7 @@ Partial Public Class frmImplicit
         'if equation is valid, set equation to 'strEquation'
         'else use existing equation
 
-        If Not mEquation.SetEquation(CStr(strEquation)) Then
+        If Not mEquation.SetEquation(strEquation) Then
 
             MsgBox(mEquation.GetErrorMessage)
             Return False

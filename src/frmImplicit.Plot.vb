@@ -34,14 +34,11 @@ Partial Public Class frmImplicit
         End If
     End Sub
     Private Sub ClearGraphics()
-        Dim myGraphics As Graphics = pboPlot.CreateGraphics
         ' A minimized or collapsed picture box has zero size, and a Bitmap cannot be created with
         ' a zero dimension.
         If pboPlot.Width * pboPlot.Height = 0 Then Exit Sub
         Dim newImageOnPictureBox1 As New Bitmap(pboPlot.Width, pboPlot.Height)
-        newImageOnPictureBox1 = New Bitmap(pboPlot.Width, pboPlot.Height)
         pboPlot.Image = newImageOnPictureBox1
-        Dim g As Graphics = Graphics.FromImage(newImageOnPictureBox1)
         mPbmp = newImageOnPictureBox1
         rtbColor.Clear()
     End Sub
@@ -128,9 +125,7 @@ Partial Public Class frmImplicit
         Dim ylow As Single
         Dim yhigh As Single
         Dim xyrange As strXYRange
-        Dim pbmp As Bitmap
         Dim g As Graphics
-        Dim myPen As Pen
         Dim zipmatrix(,) As Double
         Dim ydash As New GraphicsPath
         Dim x0 As Integer
@@ -142,8 +137,6 @@ Partial Public Class frmImplicit
             Exit Sub
         End If
         Cursor.Current = Cursors.WaitCursor
-        pbmp = New Bitmap(pboPlot.Width, pboPlot.Height)
-        Dim newImageOnPictureBox1 As New Bitmap(pboPlot.Width, pboPlot.Height)
         ' Drawing goes onto the shared mPbmp, so earlier level curves stay on screen between runs.
         ' Only a resize or ClearGraphics replaces that bitmap.
         pboPlot.Image = mPbmp
@@ -179,10 +172,9 @@ Partial Public Class frmImplicit
         mypath.AddLine(New PointF(xlow, 0), New PointF(xhigh, 0))
         ydash.AddLine(New PointF(0, yhigh), New PointF(0, ylow))
         mypath.Transform(World)
-        myPen = mPenAxis
-        g.DrawPath(myPen, mypath)
+        g.DrawPath(mPenAxis, mypath)
         ydash.Transform(World)
-        g.DrawPath(myPen, ydash)
+        g.DrawPath(mPenAxis, ydash)
         If blnPlotFunction Then
             If mEquation.SetEquation(mstrFunctionName) = False Then
                 MsgBox(mEquation.GetErrorMessage)
