@@ -54,7 +54,7 @@ Public Class Common
                 End If
             End With
             i = i + 1
-        Loop Until i = 15
+        Loop Until i = frmImplicit.MAXIMUM_NUMBER_OF_FUNCTIONS
 
         Return ConstructString
 

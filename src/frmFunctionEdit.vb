@@ -121,7 +121,7 @@ Public Class frmFunctionEdit
         frmImplicit.mListBox.Visible = False
         frmImplicit.mListBox.Items.Clear()          'reload the function list with recog functions 
         ' Only the first 15 entries of mFunction are listed, in array order.
-        For i = 0 To 14
+        For i = 0 To frmImplicit.MAXIMUM_NUMBER_OF_FUNCTIONS - 1
             If frmImplicit.mFunction(i).Exists = True Then
                 frmImplicit.mListBox.Items.Add(New MyFunctions(frmImplicit.mFunction(i).Name)) 'list box contains only recognised functions with colours
             End If

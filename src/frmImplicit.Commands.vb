@@ -99,7 +99,7 @@ Partial Public Class frmImplicit
     Private Sub FillListBox()
         lstFunctions.Visible = False
         ' Every loop over functions assumes exactly 15 slots, numbered 0 to 14.
-        For i As Integer = 0 To 14
+        For i As Integer = 0 To MAXIMUM_NUMBER_OF_FUNCTIONS - 1
             If mFunction(i).Exists Then
                 lstFunctions.Items.Add(New MyFunctions(mFunction(i).Name))
                 ' The first item is reselected after each add, so the list ends with item 0
@@ -128,7 +128,7 @@ Partial Public Class frmImplicit
     End Sub
 
     Public Shared Sub InitializeFunctions()
-        For intCount As Integer = 0 To 14
+        For intCount As Integer = 0 To MAXIMUM_NUMBER_OF_FUNCTIONS - 1
             InitializeFunction(intCount)
         Next
     End Sub
@@ -230,7 +230,7 @@ Partial Public Class frmImplicit
 
         Dim counter As Integer
 
-        For counter = 0 To 14
+        For counter = 0 To MAXIMUM_NUMBER_OF_FUNCTIONS - 1
             If Not mFunction(counter).Exists Then
                 Return True
             End If
@@ -243,7 +243,7 @@ Partial Public Class frmImplicit
     Public Shared Function AnyFunctionsExist() As Boolean
         Dim counter As Integer
 
-        For counter = 0 To 14
+        For counter = 0 To MAXIMUM_NUMBER_OF_FUNCTIONS - 1
             If mFunction(counter).Exists Then
                 Return True
             End If
@@ -258,7 +258,7 @@ Partial Public Class frmImplicit
         'Get next available function
         Dim counter As Integer
 
-        For counter = 0 To 14
+        For counter = 0 To MAXIMUM_NUMBER_OF_FUNCTIONS - 1
             If Not mFunction(counter).Exists Then
                 Return counter
             End If
@@ -278,7 +278,7 @@ Partial Public Class frmImplicit
 
         Dim blnFound As Boolean
 
-        For intCount As Integer = 0 To 14
+        For intCount As Integer = 0 To MAXIMUM_NUMBER_OF_FUNCTIONS - 1
             blnFound = (mFunction(intCount).Name = strName)
             If blnFound Then
                 Return intCount
@@ -292,7 +292,7 @@ Partial Public Class frmImplicit
         Dim intNoOfFunctions As Integer
 
         intNoOfFunctions = 0
-        For intCount = 0 To 14
+        For intCount = 0 To MAXIMUM_NUMBER_OF_FUNCTIONS - 1
             If mFunction(intCount).Exists Then
                 intNoOfFunctions += 1
             End If
@@ -301,7 +301,7 @@ Partial Public Class frmImplicit
     End Function
 
     Public Shared Function ThisFunctionExists(ByVal FunctionName As String) As Boolean
-        For counter As Integer = 0 To 14
+        For counter As Integer = 0 To MAXIMUM_NUMBER_OF_FUNCTIONS - 1
             If mFunction(counter).Exists And mFunction(counter).Name = FunctionName Then
                 Return True
             End If

@@ -64,18 +64,18 @@ Partial Public Class frmImplicit
         ' the case that is picked.
         binary_val = 0
 
-        For ctr1 = 0 To 3
+        For ctr1 = CORNER_A To CORNER_D
             Select Case ctr1
-                Case 0
+                Case CORNER_A
                     a1 = grid(i - stepsize, j - stepsize)
                     value1 = a1
-                Case 1
+                Case CORNER_B
                     a2 = grid(i - stepsize, j)
                     value1 = a2
-                Case 2
+                Case CORNER_C
                     a3 = grid(i, j)
                     value1 = a3
-                Case 3
+                Case CORNER_D
                     a4 = grid(i, j - stepsize)
                     value1 = a4
             End Select

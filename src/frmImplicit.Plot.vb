@@ -273,7 +273,7 @@ Partial Public Class frmImplicit
         ' number while cells are drawn.
         Dim C As Double = CType(txtC.Text, Double)
         Dim marker As Short = 0
-        Dim corner_consider As Integer = 0
+        Dim corner_consider As Integer = CORNER_A
         Dim temp_value As Double
         Dim value_a As Double
         Dim value_b As Double
@@ -283,18 +283,18 @@ Partial Public Class frmImplicit
         ' is (grid_x1, grid_y1), b is (grid_x2, grid_y1), c is (grid_x2, grid_y2) and d is
         ' (grid_x1, grid_y2). "second" supplies a and d, "first" supplies b and c, taken at i -
         ' stepsize and at i.
-        Do While corner_consider <= 3
+        Do While corner_consider <= CORNER_D
             Select Case corner_consider
-                Case 0
+                Case CORNER_A
                     value_a = second(i - stepsize)
                     temp_value = value_a
-                Case 1
+                Case CORNER_B
                     value_b = first(i - stepsize)
                     temp_value = value_b
-                Case 2
+                Case CORNER_C
                     value_c = first(i)
                     temp_value = value_c
-                Case 3
+                Case CORNER_D
                     value_d = second(i)
                     temp_value = value_d
             End Select

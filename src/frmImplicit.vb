@@ -12,7 +12,7 @@ Partial Public Class frmImplicit
     ''' index equals MAXIMUM_NUMBER_OF_FUNCTIONS. Being Shared, there is one function set for the
     ''' whole process, not one per form instance.
     ''' </summary>
-    Public Shared mFunction(15) As strFunction
+    Public Shared mFunction(MAXIMUM_NUMBER_OF_FUNCTIONS) As strFunction
     ''' <summary>
     ''' One shared parser serves every caller, so its state is shared across forms.
     ''' </summary>
