@@ -52,8 +52,8 @@ Partial Public Class frmImplicit
             ' Maps pixels to world coordinates, with y inverted. For example, with both axes from
             ' -5 to 5 in a 400 x 400 box, the pixel (100, 100) shows (-2.5, 2.5). While a limit
             ' box holds no number, such as "." being typed, no coordinates are shown.
-            xval = CType((CType(txtXmax.Text, Double) - CType(txtXmin.Text, Double)) * e.X / CType(pboPlot.Width, Double) + CType(txtXmin.Text, Double), Decimal)
-            yval = CType(-(CType(txtYmax.Text, Double) - CType(txtYmin.Text, Double)) * e.Y / CType(pboPlot.Height, Double) + CType(txtYmax.Text, Double), Decimal)
+            xval = CType((CType(txtXmax.Text, Double) - CType(txtXmin.Text, Double)) * e.X / pboPlot.Width + CType(txtXmin.Text, Double), Decimal)
+            yval = CType(-(CType(txtYmax.Text, Double) - CType(txtYmin.Text, Double)) * e.Y / pboPlot.Height + CType(txtYmax.Text, Double), Decimal)
             ' cboDecimals is read only while coordinates are shown. chkCoordinates_CheckedChanged
             ' keeps it enabled only then.
             xstr = FormatNumber(xval, CInt(cboDecimals.Text), TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
